@@ -1,0 +1,17 @@
+Imports System.Web
+Imports System.Web.UI
+Imports System.Web.UI.WebControls
+Imports System.Web.Security
+Imports System.Web.UI.HtmlControls
+
+''' <summary>
+''' Content pages fill the HeadContent placeholder declared in the designer file.
+''' </summary>
+Public Class Site
+    Inherits System.Web.UI.MasterPage
+
+    Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+
+    End Sub
+
+End Class
