@@ -39,6 +39,11 @@ Public Class RSS
         Dim items1 As New List(Of SyndicationItem)
         Do While (reader.Read())
             Dim syndicationItem1 As New SyndicationItem()
+            syndicationItem1.Title = makeRssTxt(reader("title"))
+            syndicationItem1.Summary = makeRssTxt(reader("description"))
+            If okURL(reader("link").ToString()) Then
+                syndicationItem1.Links.Add(mkRssLink(reader("link")))
+            End If
 
             items1.Add(syndicationItem1)
         Loop
@@ -55,13 +60,13 @@ Public Class RSS
         xmlFile.Close()
     End Sub
     Private Function mkRssLink(ByVal someLocation As String) As SyndicationLink
-
+        Return SyndicationLink.CreateAlternateLink(New Uri(someLocation))
     End Function
     Private Function makeRssTxt(ByVal someString As String) As TextSyndicationContent
         Return SyndicationContent.CreatePlaintextContent(someString)
     End Function
     Private Function okURL(ByVal urlStr As String) As Object
-
+        Return Uri.IsWellFormedUriString(urlStr, UriKind.Absolute)
     End Function
 
 End Class

@@ -1,0 +1,1 @@
+<%@ Page Language="vb" AutoEventWireup="false" CodeBehind="RSS2.aspx.vb" Inherits="eltania.RSS" %>

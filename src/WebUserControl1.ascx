@@ -1,0 +1,1 @@
+<%@ Control Language="vb" AutoEventWireup="false" Inherits="eltania.WebUserControl1" %>
