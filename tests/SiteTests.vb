@@ -13,8 +13,9 @@ Public Class SiteTests
         Assert.Equal("default Food", channel.Element("title").Value)
         Dim items = channel.Elements("item").ToList()
         Assert.Equal(5, items.Count)
-        Assert.Equal("Grill House|http://example.com/grill|Charcoal chicken",
-                     items(0).Element("title").Value & "|" & items(0).Element("link").Value & "|" & items(0).Element("description").Value)
+        Assert.Equal("Grill House", items(0).Element("title").Value)
+        Assert.Equal("http://example.com/grill", items(0).Element("link").Value)
+        Assert.Equal("Charcoal chicken", items(0).Element("description").Value)
         Assert.Null(items(2).Element("link"))
     End Sub
 
