@@ -37,16 +37,21 @@ Public Class RSS
         reader = cmd.ExecuteReader()
 
         Dim items1 As New List(Of SyndicationItem)
-        Do While (reader.Read())
-            Dim syndicationItem1 As New SyndicationItem()
-            syndicationItem1.Title = makeRssTxt(reader("title"))
-            syndicationItem1.Summary = makeRssTxt(reader("description"))
-            If okURL(reader("link").ToString()) Then
-                syndicationItem1.Links.Add(mkRssLink(reader("link")))
-            End If
+        Try
+            Do While (reader.Read())
+                Dim syndicationItem1 As New SyndicationItem()
+                syndicationItem1.Title = makeRssTxt(reader("title"))
+                syndicationItem1.Summary = makeRssTxt(reader("description"))
+                If okURL(reader("link").ToString()) Then
+                    syndicationItem1.Links.Add(mkRssLink(reader("link")))
+                End If
 
-            items1.Add(syndicationItem1)
-        Loop
+                items1.Add(syndicationItem1)
+            Loop
+        Finally
+            reader.Close()
+            connDB.Close()
+        End Try
         syndicationFeed1.Items = items1
 
         Dim xmlFile As XmlWriter

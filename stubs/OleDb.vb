@@ -16,6 +16,10 @@ Namespace Global.System.Data.OleDb
             Dim source As String = Regex.Match(connectionString, "Data Source=([^;]*)", RegexOptions.IgnoreCase).Groups(1).Value
             Database.ReadXml(source.Replace("|DataDirectory|", AppDomain.CurrentDomain.GetData("DataDirectory") & "/"))
         End Sub
+
+        Public Sub Close()
+            Database.Clear()
+        End Sub
     End Class
 
     Public Class OleDbCommand
@@ -48,6 +52,10 @@ Namespace Global.System.Data.OleDb
             remaining -= 1
             Return remaining >= 0 AndAlso rows.Read()
         End Function
+
+        Public Sub Close()
+            rows.Close()
+        End Sub
 
         Default Public ReadOnly Property Item(ByVal name As String) As Object
             Get
