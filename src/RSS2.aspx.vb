@@ -70,7 +70,7 @@ Public Class RSS
     Private Function makeRssTxt(ByVal someString As String) As TextSyndicationContent
         Return SyndicationContent.CreatePlaintextContent(someString)
     End Function
-    Private Function okURL(ByVal urlStr As String) As Object
+    Private Function okURL(ByVal urlStr As String) As Boolean
         Return Uri.IsWellFormedUriString(urlStr, UriKind.Absolute)
     End Function
 
