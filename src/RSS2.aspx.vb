@@ -54,15 +54,15 @@ Public Class RSS
         End Try
         syndicationFeed1.Items = items1
 
-        Dim xmlFile As XmlWriter
+        Dim writer As XmlWriter
         ' The XML goes straight into the response body.
-        xmlFile = XmlWriter.Create(Response.OutputStream)
+        writer = XmlWriter.Create(Response.OutputStream)
 
         Dim rssFormatter As New Rss20FeedFormatter(syndicationFeed1)
 
-        rssFormatter.WriteTo(xmlFile)
+        rssFormatter.WriteTo(writer)
         ' Closing flushes the buffered XML to the response. Without it the feed can be cut short.
-        xmlFile.Close()
+        writer.Close()
     End Sub
     Private Function mkRssLink(ByVal someLocation As String) As SyndicationLink
         Return SyndicationLink.CreateAlternateLink(New Uri(someLocation))
